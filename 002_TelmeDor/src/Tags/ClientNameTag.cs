@@ -1,0 +1,20 @@
+using Loggly;
+using System;
+
+namespace TelmeDor.Tags
+{
+    /// <summary>
+    /// This tag emits whatever text Formatter holds; a null Formatter gives a null value.
+    /// </summary>
+    public class ClientNameTag : ComplexTag
+    {
+        public String Formatter { get; set; }
+        public override string InputValue
+        {
+            get
+            {
+                return this.Formatter;
+            }
+        }
+    }
+}
