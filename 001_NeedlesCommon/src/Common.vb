@@ -194,7 +194,7 @@ Public Class FileSystem
                                                         IO.FileAccess.Read, IO.FileShare.None)
             fileStream.Close()
 
-        Catch exception As System.IO.IOException When Runtime.InteropServices.Marshal.GetLastWin32Error() = 32
+        Catch exception As System.IO.IOException When (exception.HResult And &HFFFF) = 32
             ' ERROR_SHARING_VIOLATION 
             Return False
 
