@@ -2,6 +2,7 @@ using Loggly;
 using Loggly.Config;
 using System;
 using System.ComponentModel;
+using TelmeDor.Tags;
 
 namespace TelmeDor
 {

@@ -32,7 +32,7 @@ namespace TelmeDor.Tags
         {
             // The 32-bit registry view is used, so the same key is read from both 32-bit and
             // 64-bit processes.
-            using (RegistryKey baseKey = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, RegistryView.Registry32).OpenSubKey("SOFTWARE\\Microsoft\\NET Framework Setup\\NDP\\v4\\Full\\"))
+            using (RegistryKey baseKey = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, RegistryView.Registry32).OpenSubKey("SOFTWARE\\Microsoft\\NET Framework Setup\\NDP\\v4\\Full"))
             {
                 // A Release value under v4\Full takes precedence; the older scan runs only when it
                 // is absent.
