@@ -8,7 +8,7 @@ Public Class TaskPane
         TemplateWizard
     End Enum
     Public TaskPaneValue As TaskPaneType
-    Public sngScaleFactor As Single
+    Public sngScaleFactor As Single = 1
 #End Region
 #Region "Form Control"
     Private Sub TaskPane_Load(sender As Object, e As EventArgs) Handles Me.Load
@@ -70,8 +70,8 @@ Public Class TaskPane
         ' Call this to scale the given form based on the user's screen
         Using g As Graphics = WindowsForm.CreateGraphics
             If g.DpiX > 96 Then
-                ' At 144 DPI this gives 144 / 96 = 1.5; at 96 DPI or below the factor is left at
-                ' whatever value it already held.
+                ' At 144 DPI this gives 144 / 96 = 1.5; at 96 DPI or below the factor keeps the
+                ' value it already held, 1 at first.
                 sngScaleFactor = g.DpiX / 96.0F
             End If
             ' Only scale when WindowsForm.AutoScaleDimensions = WindowsForm.CurrentAutoScaleDimensions
