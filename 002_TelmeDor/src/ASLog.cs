@@ -83,6 +83,8 @@ namespace TelmeDor
             // Port 443 pairs with the HTTPS transport set on the next line; change them together.
             _config.Transport.EndpointPort = 443;
             _config.Transport.LogTransport = LogTransport.Https;
+            // The tags are rebuilt on each call, so repeated calls don't add them twice.
+            _config.TagConfig.Tags.Clear();
             // Each app type gets its own tag set. Web adds the IIS version, Windows adds the
             // Sybase version, and any other value gets only the machine, OS and .NET tags.
             if (AppType == AppType.Web)
@@ -227,7 +229,8 @@ namespace TelmeDor
             else
             {
                 // IsEnabled must be set before Initialize, because the configuration copies it
-                // into the Loggly settings at that point.
+                // into the Loggly settings at that point; the caller's value is kept to restore.
+                bool wasEnabled = IsEnabled;
                 IsEnabled = true;
                 Initialize();
                 var data = new LogglyEvent();
@@ -235,9 +238,9 @@ namespace TelmeDor
                 data.Data.Add("Message", ex.Message);
                 data.Data.Add("Exception", ex);
                 client.Log(data);
-                // Both flags are reset afterwards, so a later Info or Debug call is still dropped
-                // until Initialize is called.
-                IsEnabled = false;
+                // IsEnabled gets the caller's value back and isInitialized is reset, so a later
+                // Info or Debug call is still dropped until Initialize is called.
+                IsEnabled = wasEnabled;
                 isInitialized = false;
             }
         }
@@ -265,6 +268,7 @@ namespace TelmeDor
             }
             else
             {
+                bool wasEnabled = IsEnabled;
                 IsEnabled = true;
                 Initialize();
                 var data = new LogglyEvent();
@@ -275,7 +279,7 @@ namespace TelmeDor
                     data.Data.Add(obj.GetType().Name, obj);
                 }
                 client.Log(data);
-                IsEnabled = false;
+                IsEnabled = wasEnabled;
                 isInitialized = false;
             }
         }
@@ -299,6 +303,7 @@ namespace TelmeDor
             }
             else
             {
+                bool wasEnabled = IsEnabled;
                 IsEnabled = true;
                 Initialize();
                 var data = new LogglyEvent();
@@ -306,7 +311,7 @@ namespace TelmeDor
                 data.Data.Add("Message", message);
                 data.Data.Add("Exception", ex);
                 client.Log(data);
-                IsEnabled = false;
+                IsEnabled = wasEnabled;
                 isInitialized = false;
             }
         }

@@ -78,7 +78,6 @@ public class ASLogTests : IDisposable
     {
         ASLog.Initialize(AppType.Web);
         Assert.Equal(new[] { "Application-Desk_2.1", "Client-Acme", Platform, OSVersion, "", "IIS Version-0.0" }, Tags());
-        LogglyConfig.Instance.TagConfig.Tags.Clear();
         ASLog.AppName = "";
         ASLog.FirmName = "";
         ASLog.Initialize(AppType.Web);
@@ -124,6 +123,17 @@ public class ASLogTests : IDisposable
     }
 
     [Fact]
+    public void ErrorsBeforeInitializeKeepTheCallersSettingAndAddNoTags()
+    {
+        ASLog.Error(new InvalidOperationException("first"));
+        ASLog.Error("second", new Version(1, 0));
+        ASLog.Error("third", new ArgumentException("bad"));
+        Assert.True(ASLog.IsEnabled);
+        ASLog.Initialize();
+        Assert.Equal(6, Sent(() => ASLog.Info("after")).Single()["tags"].Count());
+    }
+
+    [Fact]
     public void ErrorsOfAnInitializedLoggerKeepItInitialized()
     {
         ASLog.Initialize();
@@ -157,6 +167,8 @@ public class ASLogTests : IDisposable
         Assert.Equal("v2.0.50727-2.0.50727.4927-2", new NETVersionTag().InputValue);
         ndp.CreateSubKey(@"v4\Full").SetValue("Release", 394802);
         Assert.Equal(".NET Framework Version: 4.6.2 ", new NETVersionTag().InputValue);
+        ndp.CreateSubKey(@"v4\Full").SetValue("Release", 528040);
+        Assert.Equal(".NET Framework Version: 4.8 or later ", new NETVersionTag().InputValue);
     }
 
     [Fact]

@@ -66,8 +66,8 @@ namespace TelmeDor.Tags
                     if (versionKeyName.StartsWith("v"))
                     {
 
-                        // Subkeys opened in this loop are not disposed.
-                        RegistryKey versionKey = ndpKey.OpenSubKey(versionKeyName);
+                        // Each key opened here is disposed when its block ends.
+                        using RegistryKey versionKey = ndpKey.OpenSubKey(versionKeyName);
                         string name = (string)versionKey.GetValue("Version", "");
                         string sp = versionKey.GetValue("SP", "").ToString();
                         string install = versionKey.GetValue("Install", "").ToString();
@@ -89,7 +89,7 @@ namespace TelmeDor.Tags
                             // instead, in enumeration order.
                             foreach (string subKeyName in versionKey.GetSubKeyNames())
                             {
-                                RegistryKey subKey = versionKey.OpenSubKey(subKeyName);
+                                using RegistryKey subKey = versionKey.OpenSubKey(subKeyName);
                                 name = (string)subKey.GetValue("Version", "");
                                 if (!string.IsNullOrEmpty(name))
                                 {
@@ -129,7 +129,7 @@ namespace TelmeDor.Tags
         /// </summary>
         private static string CheckFor45PlusVersion(int releaseKey)
         {
-            if (releaseKey >= 528049)
+            if (releaseKey >= 528040)
                 return "4.8 or later";
             if (releaseKey >= 461808)
                 return "4.7.2";
