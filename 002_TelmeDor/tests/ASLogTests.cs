@@ -30,7 +30,6 @@ public class ASLogTests : IDisposable
         ASLog.IsEnabled = true;
         ASLog.isInitialized = false;
         ASLog.Instance = null;
-        LogglyConfig.Instance.TagConfig.Tags.Clear();
     }
 
     public void Dispose()
