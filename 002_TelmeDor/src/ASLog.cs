@@ -263,7 +263,7 @@ namespace TelmeDor
                     // The payload key is the object's runtime type name. Logging two objects of
                     // one type in a single event would clash, but here only one is added.
                     data.Data.Add(obj.GetType().Name, obj);
-                };
+                }
                 client.Log(data);
             }
             else

@@ -95,10 +95,10 @@ namespace TelmeDor.Tags
                                 {
                                     // SP is refreshed only when the subkey has a version, so an
                                     // earlier subkey's SP can carry over.
-                                    sp = subKey.GetValue("SP", "").ToString(); ;
+                                    sp = subKey.GetValue("SP", "").ToString();
                                 }
 
-                                install = subKey.GetValue("Install", "").ToString(); ;
+                                install = subKey.GetValue("Install", "").ToString();
                                 if (string.IsNullOrEmpty(install))
                                 {
                                     // This branch uses the parent key name, while the branches

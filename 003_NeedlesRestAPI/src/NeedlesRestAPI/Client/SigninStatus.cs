@@ -17,5 +17,5 @@ namespace NeedlesRestAPI.Client
         /// such member.
         /// </summary>
         Failed
-    };
+    }
 }
