@@ -447,7 +447,7 @@ Public Class FileSystem
                         If bReturnPathOnly Then
                             GetFile = strPathAndFile
                         Else
-                            GetFile = Replace(fi.Name.ToString, "#", " ") & "#" & strPathAndFile
+                            GetFile = Replace(fi.Name, "#", " ") & "#" & strPathAndFile
                         End If
                     End If
                 End If
@@ -695,7 +695,7 @@ Public Class Helper
     End Function
 
     Public Shared Function BytesToGB(bytes As ULong) As Decimal
-        If bytes > New Decimal(0) Then
+        If bytes > 0 Then
             ' Rounded to one decimal, e.g. 1,610,612,736 bytes gives 1.5.
             Return CDec(Math.Round(bytes / 1024.0 / 1024.0 / 1024.0, 1))
         Else
